@@ -395,7 +395,7 @@ Public Class FrmUpdate
         Do
             CurrentLine = Reader.ReadLine()
             If Not CurrentLine Is Nothing Then
-                LineString += CurrentLine
+                LineString += CurrentLine & vbCrLf
             Else
                 Exit Do
             End If
