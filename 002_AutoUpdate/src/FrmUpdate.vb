@@ -39,12 +39,7 @@ Public Class FrmUpdate
                 Me.TopLevel = False
             End If
         End If
-        '手动调用
-        If args.Length = 2 Then
-            If args(1).ToLower = GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(852) Then
-                下载模式()
-            End If
-        End If
+        下载模式()
     End Sub
 #End Region
 
@@ -146,7 +141,7 @@ Public Class FrmUpdate
                     End If
                 ElseIf index = 888 Then
                     tmrWait.Enabled = False
-                Else
+                ElseIf CDbl(total) > 0 Then
                     lvFiles.Items(index).SubItems(3).Text = Mid(CStr((CDbl(current) / CDbl(total)) * 100), 1, 5) + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1228)
                     pbDownload.Value = CInt((CDbl(current) / CDbl(total)) * 100)
                 End If
@@ -263,7 +258,8 @@ Public Class FrmUpdate
         If p_sFileUrl <> "" Then
             Dim objDownLoad As HttpWebRequest
             Dim objResponse As HttpWebResponse
-            Dim objStream As Stream
+            Dim objStream As Stream = Nothing
+            Dim objFileStream As Stream = Nothing
             Dim intFileSize As Long
             Try
                 objDownLoad = HttpWebRequest.Create(p_sFileUrl)
@@ -276,7 +272,6 @@ Public Class FrmUpdate
                 If Directory.Exists(p_sSaveTo.Substring(0, p_sSaveTo.LastIndexOf(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1776)))) = False Then
                     MkDir(p_sSaveTo.Substring(0, p_sSaveTo.LastIndexOf(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1782))))
                 End If
-                Dim objFileStream As Stream
                 objFileStream = New FileStream(p_sSaveTo, FileMode.Create)
                 Dim intBufferSize As Integer
                 Dim tempss As Long = 0
@@ -292,6 +287,8 @@ Public Class FrmUpdate
                 objStream.Close()
                 Return True
             Catch
+                If objFileStream IsNot Nothing Then objFileStream.Close()
+                If objStream IsNot Nothing Then objStream.Close()
                 Return False
             End Try
         Else
