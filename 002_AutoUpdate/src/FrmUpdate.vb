@@ -77,7 +77,7 @@ Public Class FrmUpdate
         End If
     End Sub
 
-    Public Delegate Sub AddItemCallback(ByVal Str1 As Integer, ByVal Str2 As String, ByVal Str3 As String)
+    Public Delegate Sub AddItemCallback(ByVal index As Integer, ByVal current As String, ByVal total As String)
 
     Private Sub 下载状态(ByVal index As Integer, ByVal current As String, ByVal total As String)
         If GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.bfKjZoYdW(12) Then Exit Sub
@@ -180,20 +180,19 @@ Public Class FrmUpdate
             End If
             Application.Exit()
         Else
-            Dim foo As DictionaryEntry
+            Dim entry As DictionaryEntry
             Dim enumerator As IDictionaryEnumerator
             enumerator = downloadList.GetEnumerator
             While enumerator.MoveNext
-                foo = CType(enumerator.Current, DictionaryEntry)
-                Dim D1_ As String = CStr(foo.Key).ToLower
-                Dim D2_ As String = mainProgram.ToLower
-                If D1_.Contains(mainProgram.ToLower & GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1396)) OrElse D1_.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1408)) OrElse D1_.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1420)) Then
+                entry = CType(enumerator.Current, DictionaryEntry)
+                Dim url As String = CStr(entry.Key).ToLower
+                If url.Contains(mainProgram.ToLower & GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1396)) OrElse url.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1408)) OrElse url.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1420)) Then
                     Dim aryProcess() As Process = Process.GetProcessesByName(mainProgram)
-                    For Each aryProcess_i As Process In aryProcess
+                    For Each runningProcess As Process In aryProcess
                         Dim dr As DialogResult
                         dr = MessageBox.Show(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1432), GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1478), System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation)
                         If dr = DialogResult.Yes Then
-                            aryProcess_i.Kill()
+                            runningProcess.Kill()
                             Me.Visible = True
                             Me.TopLevel = True
                             askToStart = True
@@ -220,18 +219,18 @@ Public Class FrmUpdate
     Private Sub 读取本地升级文件()
         If GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.bfKjZoYdW(20) Then Exit Sub
         Try
-            Dim XMLID8_文档变量 As New XmlDocument
-            XMLID8_文档变量.Load(localVersionFile)
-            appName = XMLID8_文档变量(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1504))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1530)).InnerText '获得信息
-            mainProgram = XMLID8_文档变量(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1556))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1582)).InnerText '获得信息
-            serverUrl = XMLID8_文档变量(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1602))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1628)).InnerText '获得信息
-            updateInfo = XMLID8_文档变量(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1656))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1682)).InnerText '获得信息
-            localFiles = XMLID8_文档变量.SelectNodes(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1714))
+            Dim xmlDoc As New XmlDocument
+            xmlDoc.Load(localVersionFile)
+            appName = xmlDoc(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1504))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1530)).InnerText '获得信息
+            mainProgram = xmlDoc(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1556))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1582)).InnerText '获得信息
+            serverUrl = xmlDoc(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1602))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1628)).InnerText '获得信息
+            updateInfo = xmlDoc(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1656))(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1682)).InnerText '获得信息
+            localFiles = xmlDoc.SelectNodes(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1714))
             Dim I As Integer
             For I = 0 To localFiles.Count - 1
-                Dim Key_ As String = localFiles.Item(I).Item(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1754)).InnerText
-                Dim Value_ As String = localFiles.Item(I).Item(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1766)).InnerText
-                localVersions.Add(Key_, Value_)
+                Dim fileName As String = localFiles.Item(I).Item(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1754)).InnerText
+                Dim fileVersion As String = localFiles.Item(I).Item(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1766)).InnerText
+                localVersions.Add(fileName, fileVersion)
             Next
         Catch
         End Try
@@ -274,13 +273,13 @@ Public Class FrmUpdate
                 End If
                 objFileStream = New FileStream(p_sSaveTo, FileMode.Create)
                 Dim intBufferSize As Integer
-                Dim tempss As Long = 0
+                Dim received As Long = 0
                 Dim objPart(1024) As Byte
                 intBufferSize = objStream.Read(objPart, 0, objPart.Length)
                 While intBufferSize > 0
                     objFileStream.Write(objPart, 0, intBufferSize)
-                    tempss = intBufferSize + tempss
-                    Call 下载状态(p_iIndex, CStr(tempss), CStr(intFileSize))
+                    received = intBufferSize + received
+                    Call 下载状态(p_iIndex, CStr(received), CStr(intFileSize))
                     intBufferSize = objStream.Read(objPart, 0, objPart.Length)
                 End While
                 objFileStream.Close()
@@ -298,25 +297,25 @@ Public Class FrmUpdate
     Private Sub 自动更新()
         If GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.bfKjZoYdW(24) Then Exit Sub
         Dim systemCount As Integer
-        Dim AllIsTrue As Boolean = True
-        Dim foo As DictionaryEntry
+        Dim downloaded As Boolean = True
+        Dim entry As DictionaryEntry
         Dim enumerator As IDictionaryEnumerator
         enumerator = downloadList.GetEnumerator
         Dim i As Integer = 0
         While enumerator.MoveNext
-            foo = CType(enumerator.Current, DictionaryEntry)
-            AllIsTrue = populateTable(CStr(foo.Key), CStr(foo.Value), i)
-            If Not AllIsTrue Then
+            entry = CType(enumerator.Current, DictionaryEntry)
+            downloaded = populateTable(CStr(entry.Key), CStr(entry.Value), i)
+            If Not downloaded Then
                 For systemCount = 0 To 2
-                    If Not AllIsTrue Then
-                        AllIsTrue = populateTable(CStr(foo.Key), CStr(foo.Value), i)
+                    If Not downloaded Then
+                        downloaded = populateTable(CStr(entry.Key), CStr(entry.Value), i)
                     End If
                 Next
             End If
-            If Not AllIsTrue Then
+            If Not downloaded Then
                 Try
-                    If System.IO.File.Exists(foo.Value.ToString) Then
-                        Kill(foo.Value.ToString)
+                    If System.IO.File.Exists(entry.Value.ToString) Then
+                        Kill(entry.Value.ToString)
                     End If
                 Catch
 
@@ -371,9 +370,9 @@ Public Class FrmUpdate
 
             Dim listFile As String = updateFolder + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1952)
             populateTable(serverUrl + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1984), listFile, 888)
-            Dim xmlDoc_ = New Xml.XmlDocument
-            xmlDoc_.Load(listFile)
-            serverFiles = xmlDoc_.SelectNodes(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(2016))
+            Dim xmlDoc = New Xml.XmlDocument
+            xmlDoc.Load(listFile)
+            serverFiles = xmlDoc.SelectNodes(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(2016))
             checkCount += 1
             If checkCount <= 1 Then
                 下载状态(999, "", "")
