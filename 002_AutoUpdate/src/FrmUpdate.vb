@@ -253,7 +253,7 @@ Public Class FrmUpdate
         End Try
     End Function
 
-    Private Function populateTable(ByVal p_sFileUrl As String, ByVal p_sSaveTo As String, ByVal p_iIndex As Integer) As Boolean
+    Private Function 下载文件(ByVal p_sFileUrl As String, ByVal p_sSaveTo As String, ByVal p_iIndex As Integer) As Boolean
         If p_sFileUrl <> "" Then
             Dim objDownLoad As HttpWebRequest
             Dim objResponse As HttpWebResponse
@@ -304,11 +304,11 @@ Public Class FrmUpdate
         Dim i As Integer = 0
         While enumerator.MoveNext
             entry = CType(enumerator.Current, DictionaryEntry)
-            downloaded = populateTable(CStr(entry.Key), CStr(entry.Value), i)
+            downloaded = 下载文件(CStr(entry.Key), CStr(entry.Value), i)
             If Not downloaded Then
                 For systemCount = 0 To 2
                     If Not downloaded Then
-                        downloaded = populateTable(CStr(entry.Key), CStr(entry.Value), i)
+                        downloaded = 下载文件(CStr(entry.Key), CStr(entry.Value), i)
                     End If
                 Next
             End If
@@ -369,7 +369,7 @@ Public Class FrmUpdate
         Try
 
             Dim listFile As String = updateFolder + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1952)
-            populateTable(serverUrl + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1984), listFile, 888)
+            下载文件(serverUrl + GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1984), listFile, 888)
             Dim xmlDoc = New Xml.XmlDocument
             xmlDoc.Load(listFile)
             serverFiles = xmlDoc.SelectNodes(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(2016))

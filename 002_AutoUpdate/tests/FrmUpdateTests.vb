@@ -54,7 +54,7 @@ Public Class FrmUpdateTests
     End Function
 
     Private Shared Function Download(ByVal form As FrmUpdate, ByVal url As String, ByVal file As String, ByVal index As Integer) As Boolean
-        Dim call_ As Task(Of Object) = Task.Run(Function() Invoke(form, "populateTable", url, file, index))
+        Dim call_ As Task(Of Object) = Task.Run(Function() Invoke(form, "下载文件", url, file, index))
         Assert.True(call_.Wait(20000), "download hangs (an error box is shown)")
         Return call_.Result
     End Function
