@@ -189,9 +189,7 @@ Public Class FrmUpdate
                 If url.Contains(mainProgram.ToLower & GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1396)) OrElse url.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1408)) OrElse url.Contains(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1420)) Then
                     Dim aryProcess() As Process = Process.GetProcessesByName(mainProgram)
                     For Each runningProcess As Process In aryProcess
-                        Dim dr As DialogResult
-                        dr = MessageBox.Show(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1432), GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1478), System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation)
-                        If dr = DialogResult.Yes Then
+                        If MessageBox.Show(GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1432), GAhP8e16QuUVOJu1HG.t9v7k0nG0dQXpq9L0C.t(1478), System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Exclamation) = DialogResult.Yes Then
                             runningProcess.Kill()
                             Me.Visible = True
                             Me.TopLevel = True
@@ -401,8 +399,7 @@ Public Class FrmUpdate
         Dim SqlListTemp As New ArrayList()
         Dim i As Integer = 0
         For i = 0 To SqlList.Length - 2 Step 1
-            Dim SqlLineTemp As String = SqlList(i)
-            SqlListTemp.Add(SqlLineTemp)
+            SqlListTemp.Add(SqlList(i))
         Next i
         Try
             DbHelperOleDb.ExecuteSqlTran(SqlListTemp)
